@@ -75,7 +75,7 @@ Public MustInherit Class ProgramTest
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "greenbutton.ini"), Path.Combine(Folder, "C:\greenbutton.ini"))
         Directory.SetCurrentDirectory(Folder)
         Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GreenDB.sql")))
-        Sql("UPDATE SMTPsettings SET ServerName = '127.0.0.1', SMTPport = '" & SmtpStandIn.Port & "';")
+        Sql("UPDATE SMTPsettings SET ServerName = '127.0.0.1', SMTPport = '2526';")
     End Sub
 
     ''' <summary>The program's own default instances, as its menus and forms reach them.</summary>
@@ -120,8 +120,8 @@ Public MustInherit Class ProgramTest
             Invoke(target, New Object() {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs action, answering every message box that it shows with answer; returns
-    ''' each box as "caption: text".</summary>
+    ''' <summary>Runs action, answering every message box that it shows (Mono's MessageBoxForm)
+    ''' with answer; returns each box as "caption: text".</summary>
     Protected Shared Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
         Dim shown As New List(Of String)
         Using watcher As New Timer With {.Interval = 50}
