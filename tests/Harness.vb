@@ -120,9 +120,9 @@ Public MustInherit Class ProgramTest
             Invoke(target, New Object() {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs action, answering every message box that it shows (Mono's MessageBoxForm)
-    ''' with answer; returns each box as "caption: text".</summary>
-    Protected Shared Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
+    ''' <summary>Runs action, answering OK to every message box that it shows (Mono's
+    ''' MessageBoxForm); returns each box as "caption: text".</summary>
+    Protected Shared Function Answering(ByVal action As Action) As List(Of String)
         Dim shown As New List(Of String)
         Using watcher As New Timer With {.Interval = 50}
             AddHandler watcher.Tick,
@@ -130,7 +130,7 @@ Public MustInherit Class ProgramTest
                     For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None).ToList()
                         Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
                         shown.Add(box.Text & ": " & CStr(text))
-                        box.DialogResult = answer
+                        box.DialogResult = DialogResult.OK
                     Next
                 End Sub
             watcher.Start()
