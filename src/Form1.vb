@@ -327,11 +327,14 @@ Public Class Form1
         conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDataPath & "\DB\GreenDB.mdb;" & "Jet OLEDB:Database Password= '" & strPassword & "';"
         da.SelectCommand = New OleDbCommand("Select Emailed, ID From Alerts WHERE ID = " & lgDBRecordNumber & "")
         da.SelectCommand.Connection = conn
-        da.UpdateCommand = New OleDbCommand("UPDATE Alerts SET Emailed = @Emailed")
+        da.UpdateCommand = New OleDbCommand("UPDATE Alerts SET Emailed = @Emailed WHERE ID = @ID")
         da.UpdateCommand.Connection = conn
-        ' The parameter is bound to the Emailed source column, so da.Update takes its value from
-        ' the edited row.
+        ' The parameters are bound to the Emailed and ID source columns, so da.Update takes their
+        ' values from the edited row.
         da.UpdateCommand.Parameters.Add("@Emailed", OleDbType.Boolean, 100, "Emailed")
+        da.UpdateCommand.Parameters.Add("@ID", OleDbType.Integer, 4, "ID")
+        ' Only this alert's row is kept, so that row lgCurrentIndex (0) is the one just read.
+        ds.Clear()
         da.Fill(ds)
         dr = ds.Tables(0).Rows(CInt(lgCurrentIndex))
         dr.BeginEdit()

@@ -9,6 +9,7 @@ Namespace Global.System.Data.OleDb
     Public Enum OleDbType
         [Boolean] = DbType.Boolean
         VarChar = DbType.String
+        [Integer] = DbType.Int32
     End Enum
 
     Public Class OleDbConnection

@@ -43,10 +43,13 @@ Public Class MainWindowTests
                       "To: one@alerts.example|Subject: Code Gray Alert|Code 911 Emergency Alert",
                       "To: two@alerts.example|Subject: Code Gray Alert|Code 911 Emergency Alert"}, Smtp.Received())
         Assert.StartsWith("Enabled. Last Emailed Alerts to (2) addresses." & vbNewLine & vbNewLine & "Code 911 Emergency Alert" & vbNewLine & "PC Name: (PC-A)", main.Label2.Text)
-        Assert.Equal("1|1|1", Sql("SELECT group_concat(Emailed, '|') FROM Alerts WHERE Active"))
+        Assert.Equal("1|1|1|0", Sql("SELECT group_concat(Emailed, '|') FROM Alerts"))
 
+        Sql("INSERT INTO Alerts VALUES (5, 'fire', 'PC-E', '2026-12-15', '12:00:00', TRUE, FALSE);")
         Tick(main)
-        Assert.Equal(6, Smtp.Received().Count)
+        Tick(main)
+        Assert.Equal(8, Smtp.Received().Count)
+        Assert.Equal("1|1|1|0|1", Sql("SELECT group_concat(Emailed, '|') FROM Alerts"))
     End Sub
 
     <Fact>
