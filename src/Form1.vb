@@ -200,10 +200,11 @@ Public Class Form1
 
     ''' <summary>
     ''' Sends one message per EmailTo row with a single recipient each, and leaves the number of
-    ''' rows read in intCountNumberOfEmailAddresses for Timer1_Tick.
+    ''' rows read in intCountNumberOfEmailAddresses for Timer1_Tick. Returns False when a send fails.
     ''' </summary>
-    Private Sub SendEmailAlert(ByVal strAlertLocation As String)
+    Private Function SendEmailAlert(ByVal strAlertLocation As String) As Boolean
         Dim mail As MailMessage
+        Dim cn As OleDbConnection = Nothing
         Try
             ' Reset first so that a failure before the address loop leaves the count at 0.
             intCountNumberOfEmailAddresses = 0
@@ -224,7 +225,7 @@ Public Class Form1
 
             Dim strPassword As String = "YOUR_DB_PASSWORD"
             Dim strDB_Connection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDataPath & "\DB\GreenDB.mdb;" & "Jet OLEDB:Database Password= '" & strPassword & "';"
-            Dim cn As OleDbConnection = New OleDbConnection(strDB_Connection)
+            cn = New OleDbConnection(strDB_Connection)
             cn.Open()
 
             Dim cmd As OleDbCommand = New OleDbCommand("SELECT EmailTextID FROM EmailTo", cn)
@@ -242,12 +243,15 @@ Public Class Form1
                 mail.Body = strAlertLocation
                 Smtp_Server.Send(mail)
             End While
-            cn.Close()
+            Return True
 
         Catch ex As Exception
             MessageBox.Show("An Error Occurred. Most Likely reason is your smtp settings are incorrect for your email provider.", "Error")
+            Return False
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Runs on the UI thread (Windows Forms timer, 10000 ms), which is why Label2 can be updated
@@ -285,21 +289,22 @@ Public Class Form1
 
                 ' Date and Time are when the mail is sent, not AlertDate/AlertTime. Example body:
                 ' "Code 911 Alert", a blank line, "PC Name: (PC1)", "Date: ...", "Time: ...".
-                SendEmailAlert("Code " & strbuttonclicked & " Alert" & vbNewLine & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
-                          "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString)
+                ' An alert whose sending failed stays unmarked, so the next tick sends it again.
+                If SendEmailAlert("Code " & strbuttonclicked & " Alert" & vbNewLine & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
+                          "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString) Then
 
-                fncChangeRecordToEmailSent()
+                    fncChangeRecordToEmailSent()
 
-                ' A count of 0 means either EmailTo is empty or SendEmailAlert failed before
-                ' reading any addresses.
-                If intCountNumberOfEmailAddresses = 0 Then
-                    Label2.Text = "You have NO email addresses setup. Add addresses with the admin alert console application."
-                ElseIf intCountNumberOfEmailAddresses = 1 Then
-                    Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") address." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
-                                    "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
-                ElseIf intCountNumberOfEmailAddresses > 1 Then
-                    Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") addresses." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
-                                    "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
+                    ' A count of 0 means EmailTo is empty.
+                    If intCountNumberOfEmailAddresses = 0 Then
+                        Label2.Text = "You have NO email addresses setup. Add addresses with the admin alert console application."
+                    ElseIf intCountNumberOfEmailAddresses = 1 Then
+                        Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") address." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
+                                        "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
+                    ElseIf intCountNumberOfEmailAddresses > 1 Then
+                        Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") addresses." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
+                                        "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
+                    End If
                 End If
 
             End While

@@ -53,7 +53,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub TickSaysWhenNoAddressIsSetUpOrTheServerIsDown()
+    Public Sub TickSaysWhenNoAddressIsSetUpOrTheServerIsDownAndRetriesLater()
         Sql("INSERT INTO Alerts VALUES (1, '911', 'PC-A', '2026-12-15', '10:00:00', TRUE, FALSE);")
         Dim main = ShowMainForm()
         Tick(main)
@@ -65,6 +65,10 @@ Public Class MainWindowTests
         Dim shown = Answering(Sub() Tick(main))
         Assert.Equal({"Error: An Error Occurred. Most Likely reason is your smtp settings are incorrect for your email provider."}, shown)
         Assert.Empty(Smtp.Received())
+
+        Sql("UPDATE SMTPsettings SET SMTPport = '2526';")
+        Tick(main)
+        Assert.Equal({"To: one@alerts.example|Subject: Code Gray Alert|Code Assistance Needed Alert"}, Smtp.Received())
     End Sub
 
     <Fact>
