@@ -122,6 +122,7 @@ Public Class Form2
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        Dim oconn As OleDb.OleDbConnection = Nothing
 
         Try
 
@@ -130,7 +131,6 @@ Public Class Form2
             Dim db As String
             Dim accessdb As String = "DB_PASSWORD_PLACEHOLDER"
             db = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Form1.strDataPath & "\DB\GreenDB.mdb;Jet OLEDB:Database Password= " & "'" & accessdb & "'" & ";"
-            Dim oconn As OleDb.OleDbConnection
             Dim cmd1 As OleDb.OleDbCommand
 
             Dim thedata As OleDb.OleDbDataReader
@@ -169,6 +169,7 @@ Public Class Form2
             ' Any failure here, such as a missing file or a wrong password, closes the settings
             ' window.
             MessageBox.Show("An Error Occurred Reading the database file. " & ex.Message, " You may not have the correct permission to the database path.")
+            If oconn IsNot Nothing Then oconn.Close()
             Me.Close()
         End Try
 
