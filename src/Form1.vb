@@ -22,7 +22,7 @@ Public Class Form1
 
 
     Dim strFirstCustomMessageConfirmationStyle2 As String
-    Dim strSecondCustomMessageonfirmationStyle2 As String
+    Dim strSecondCustomMessageConfirmationStyle2 As String
     Public intCountNumberOfEmailAddresses As Integer
 
     'DB items
@@ -113,7 +113,7 @@ Public Class Form1
             Dim strUserCustomMessage = reader.ReadLine
 
             strFirstCustomMessageConfirmationStyle2 = reader.ReadLine
-            strSecondCustomMessageonfirmationStyle2 = reader.ReadLine
+            strSecondCustomMessageConfirmationStyle2 = reader.ReadLine
 
             reader.Close()
 
@@ -124,7 +124,7 @@ Public Class Form1
             ' Both custom message lines carry a 37-character label before the value, removed by
             ' starting at character 38.
             strFirstCustomMessageConfirmationStyle2 = Trim(Mid(Trim(strFirstCustomMessageConfirmationStyle2), 38))
-            strSecondCustomMessageonfirmationStyle2 = Trim(Mid(Trim(strSecondCustomMessageonfirmationStyle2), 38))
+            strSecondCustomMessageConfirmationStyle2 = Trim(Mid(Trim(strSecondCustomMessageConfirmationStyle2), 38))
 
         Catch ex As Exception
             MessageBox.Show("An Error Occurred Reading the C:\greenbutton.ini file: " & ex.Message, "C:\greenbutton.ini Error")
@@ -284,7 +284,7 @@ Public Class Form1
                 If strbuttonclicked = "911" Then
                     strbuttonclicked = strFirstCustomMessageConfirmationStyle2
                 ElseIf strbuttonclicked = "assist" Then
-                    strbuttonclicked = strSecondCustomMessageonfirmationStyle2
+                    strbuttonclicked = strSecondCustomMessageConfirmationStyle2
                 End If
 
                 ' Date and Time are when the mail is sent, not AlertDate/AlertTime. Example body:

@@ -16,7 +16,7 @@ Public Class MainWindowTests
                     Dim main = Forms.Form1
                     Dim field = Function(name As String) CStr(GetType(Global.CodeGrayEmailServer.Form1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main))
                     seen = String.Join("|", main.strDataPath, field("strFirstCustomMessageConfirmationStyle2"),
-                                       field("strSecondCustomMessageonfirmationStyle2"), main.Text, main.Label2.Text)
+                                       field("strSecondCustomMessageConfirmationStyle2"), main.Text, main.Label2.Text)
                     main.Close()
                 End Sub
             watcher.Start()
