@@ -41,7 +41,7 @@ Public Class Form1
         System.Diagnostics.Process.Start("http://www.vendorsite.example")
     End Sub
 
-    Private Sub SettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileToolStripMenuItem.Click
+    Private Sub FileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileToolStripMenuItem.Click
     End Sub
 
     Private Sub SMTPSettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SMTPSettingsToolStripMenuItem.Click
