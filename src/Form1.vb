@@ -299,10 +299,10 @@ Public Class Form1
                     If intCountNumberOfEmailAddresses = 0 Then
                         Label2.Text = "You have NO email addresses setup. Add addresses with the admin alert console application."
                     ElseIf intCountNumberOfEmailAddresses = 1 Then
-                        Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") address." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
+                        Label2.Text = "Enabled. Last Emailed Alerts to (" & intCountNumberOfEmailAddresses & ") address." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
                                         "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
                     ElseIf intCountNumberOfEmailAddresses > 1 Then
-                        Label2.Text = "Enabled. Last Emailed Alerts to (" & CStr(intCountNumberOfEmailAddresses) & ") addresses." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
+                        Label2.Text = "Enabled. Last Emailed Alerts to (" & intCountNumberOfEmailAddresses & ") addresses." & vbNewLine & vbNewLine & "Code " & strbuttonclicked & " Alert" & vbNewLine & "PC Name: (" & drCodeRead.Item("ComputerName").ToString & ")" & vbNewLine & _
                                         "Date: " + DateTime.Now.ToShortDateString + vbNewLine & "Time: " + Now.ToShortTimeString
                     End If
                 End If
